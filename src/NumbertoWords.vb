@@ -61,23 +61,23 @@ Public Class NumbertoWords
             InitNumToWords()
         End If
 
-        If Not IsNumeric(vNumber) Then
+        Dim strDNumber As String
+        strDNumber = vNumber
+        ' treat vNumber as a string, scrub it clean for $ , and spaces
+        strDNumber = Replace(strDNumber, "$", "")
+        strDNumber = Replace(strDNumber, ",", "")
+        strDNumber = Replace(strDNumber, " ", "")
+
+        ' Accounting brackets become a minus sign, e.g. "(12.50)" turns into "-12.50".
+        If Left(strDNumber, 1) = "(" And Right(strDNumber, 1) = ")" Then
+            strDNumber = "-" & Mid(strDNumber, 2, Len(strDNumber) - 2)
+        End If
+
+        If Not IsNumeric(strDNumber) Then
             strWordDollars = "Invalid Number"
-        ElseIf Math.Abs(Val(vNumber)) >= 999999999999999.0 Then
+        ElseIf Math.Abs(Val(strDNumber)) >= 999999999999999.0 Then
             strWordDollars = "Number too big"
         Else
-
-            Dim strDNumber As String
-            strDNumber = vNumber
-            ' treat vNumber as a string, scrub it clean for $ , and spaces
-            strDNumber = Replace(strDNumber, "$", "")
-            strDNumber = Replace(strDNumber, ",", "")
-            strDNumber = Replace(strDNumber, " ", "")
-
-            ' Accounting brackets become a minus sign, e.g. "(12.50)" turns into "-12.50".
-            If Left(strDNumber, 1) = "(" And Right(strDNumber, 1) = ")" Then
-                strDNumber = "-" & Mid(strDNumber, 2, Len(strDNumber) - 2)
-            End If
 
             ' find the decimal point, everything before is dollars
             ' everything after is cents (to two digits)
@@ -104,12 +104,12 @@ Public Class NumbertoWords
                 strWordGroup = strDNumber
             End If
 
-            ' The sign stays in the integer text, so Val returns a negative value here and the
-            ' "negative" prefix below can be added.
+            ' The sign stays in the integer text; Val gives a negative value, except for "-0",
+            ' so the text itself is checked as well before "negative" is added.
             vNumber = Val(strWordGroup)
 
             ' convert dollars
-            If vNumber < 0 Then
+            If vNumber < 0 Or Left(strWordGroup, 1) = "-" Then
                 strWordDollars = "negative" ' handle negative numbers
                 vNumber = System.Math.Abs(vNumber)
             End If
@@ -117,8 +117,10 @@ Public Class NumbertoWords
             ' Log is undefined at zero, so zero is spelled directly instead.
             If vNumber > 0 Then
                 ' The group index is the whole number of thousands powers, e.g. 1234567 gives
-                ' Log1000 ≈ 2.03, so 2 ("million"); the check above keeps it at 4 or less.
+                ' Log1000 ≈ 2.03, so 2 ("million"); the logarithms can round up just below a
+                ' power of 1000 (999999999999998 gives 5), so the index steps back when needed.
                 nCount = Int(System.Math.Log(vNumber) / System.Math.Log(1000))
+                If 1000 ^ nCount > vNumber Then nCount = nCount - 1
 
                 ' if greater than 999
                 If nCount > 0 Then
@@ -155,7 +157,7 @@ Public Class NumbertoWords
                 End If
 
             Else
-                strWordDollars = "zero"
+                strWordDollars = Trim(strWordDollars & " zero")
             End If
 
             ' convert cents
