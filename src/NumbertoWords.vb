@@ -118,9 +118,11 @@ Public Class NumbertoWords
             If vNumber > 0 Then
                 ' The group index is the whole number of thousands powers, e.g. 1234567 gives
                 ' Log1000 ≈ 2.03, so 2 ("million"); the logarithms can round up just below a
-                ' power of 1000 (999999999999998 gives 5), so the index steps back when needed.
+                ' power of 1000 (999999999999998 gives 5), or down at one, so the index steps
+                ' back or on when needed.
                 nCount = Int(System.Math.Log(vNumber) / System.Math.Log(1000))
                 If 1000 ^ nCount > vNumber Then nCount = nCount - 1
+                If 1000 ^ (nCount + 1) <= vNumber Then nCount = nCount + 1
 
                 ' if greater than 999
                 If nCount > 0 Then
