@@ -49,7 +49,7 @@ Public Class NumbertoWords
 
     Public Function NumberToWords(ByVal vNumber As Object) As String
         Dim dcentsnotation As Boolean
-        Dim dollars As Double, mdnotation As Long, nCount As Long, i As Long
+        Dim dollars As Double, nDecimalPoint As Long, nCount As Long, i As Long
         Dim strWordGroup As String
         Dim strWordDollars As String
         Dim strWordCents As String, strCents As String
@@ -81,10 +81,10 @@ Public Class NumbertoWords
 
             ' find the decimal point, everything before is dollars
             ' everything after is cents (to two digits)
-            mdnotation = InStr(1, strDNumber, ".")
-            If mdnotation > 0 Then
-                strWordGroup = Left(strDNumber, mdnotation - 1)
-                strCents = Right(strDNumber, Len(strDNumber) - mdnotation)
+            nDecimalPoint = InStr(1, strDNumber, ".")
+            If nDecimalPoint > 0 Then
+                strWordGroup = Left(strDNumber, nDecimalPoint - 1)
+                strCents = Right(strDNumber, Len(strDNumber) - nDecimalPoint)
                 ' A trailing point with no digits, as in "12.", reads as "point zero".
                 If strCents = "" Then
                     strCents = "0"
